@@ -1,0 +1,22 @@
+Imports Microsoft.LightSwitch
+
+Public Partial Class Catalog
+
+    Private Sub ReportServerLink_Compute(ByRef result As String)
+        ' Set result to the desired field value
+        result = "http://reports.example/Reports/Pages/Report.aspx?ItemPath="
+    End Sub
+
+    Private Sub LinkToReport_Compute(ByRef result As String)
+        ' Set result to the desired field value
+        Dim reportPath As String = Me.Path
+        ' Only slashes and spaces are encoded, so "/Sales Data/Q1" becomes "%2fSales+Data%2fQ1";
+        ' other characters pass through unchanged.
+        reportPath = reportPath.Replace("/", "%2f")
+        reportPath = reportPath.Replace(" ", "+")
+
+        Dim link As String = Me.ReportServerLink & reportPath
+        result = link
+    End Sub
+
+End Class
