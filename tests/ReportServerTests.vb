@@ -21,6 +21,12 @@ Public Class ReportServerTests
         Next
     End Sub
 
+    Private Sub SaveTwoOfEach()
+        Dim data As ReportServerData = New DataWorkspace().ReportServerData
+        AddTwoOfEach(data)
+        data.SaveChanges()
+    End Sub
+
     <Fact>
     Public Sub ServerStartMakesTheApplicationCurrent()
         Dim commonModule As Type = GetType(Catalog).Assembly.GetType("LightSwitchApplication.Application")
@@ -52,9 +58,7 @@ Public Class ReportServerTests
 
     <Fact>
     Public Sub NewWorkspaceListsTheSavedItems()
-        Dim data As ReportServerData = New DataWorkspace().ReportServerData
-        AddTwoOfEach(data)
-        data.SaveChanges()
+        SaveTwoOfEach()
 
         Dim listed As ReportServerData = New DataWorkspace().ReportServerData
 
@@ -64,9 +68,7 @@ Public Class ReportServerTests
 
     <Fact>
     Public Sub SavedItemsAreFoundByTheirID()
-        Dim data As ReportServerData = New DataWorkspace().ReportServerData
-        AddTwoOfEach(data)
-        data.SaveChanges()
+        SaveTwoOfEach()
         Dim lookup As ReportServerData = New DataWorkspace().ReportServerData
         Dim missing As Guid = Guid.NewGuid()
 
