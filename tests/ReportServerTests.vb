@@ -80,6 +80,13 @@ Public Class ReportServerTests
     End Sub
 
     <Fact>
+    Public Sub LinkToReportEncodesThePathAfterTheServerLink()
+        Dim item As New Catalog With {.Path = "/Sales Data/Q1"}
+
+        Assert.Equal("http://reports.example/Reports/Pages/Report.aspx?ItemPath=%2fSales+Data%2fQ1", item.LinkToReport)
+    End Sub
+
+    <Fact>
     Public Sub FormattedSettingsStartsEachParameterValueOnANewLine()
         Dim subscription As New Subscription With {
             .ExtensionSettings = "<ParameterValues><ParameterValue>a</ParameterValue><ParameterValue>b</ParameterValue></ParameterValues>"}

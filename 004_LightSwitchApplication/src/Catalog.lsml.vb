@@ -10,10 +10,9 @@ Public Partial Class Catalog
     Private Sub LinkToReport_Compute(ByRef result As String)
         ' Set result to the desired field value
         Dim reportPath As String = Me.Path
-        ' Only slashes and spaces are encoded, so "/Sales Data/Q1" becomes "%2fSales+Data%2fQ1";
-        ' other characters pass through unchanged.
-        reportPath = reportPath.Replace("/", "%2f")
-        reportPath = reportPath.Replace(" ", "+")
+        ' The whole path is encoded as one query value, so "/Sales Data/Q1" becomes "%2fSales+Data%2fQ1"
+        ' and "&", "#", "+" or "%" in a path stay part of it.
+        reportPath = System.Web.HttpUtility.UrlEncode(reportPath)
 
         Dim link As String = Me.ReportServerLink & reportPath
         result = link

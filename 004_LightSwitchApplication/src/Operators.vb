@@ -9,8 +9,10 @@ Public Module Operators
         ' Sort each whitespace-deliminated word in the query alphabetically.
         Dim words() As String = searchQuery.Split(New Char() {" "c, vbTab, vbLf}, StringSplitOptions.RemoveEmptyEntries)
         ' Sorting fixes the order in which query words claim field words, so "b a" and "a b"
-        ' always give the same result.
+        ' always give the same result; reversed, a longer word claims its field word before a
+        ' word that prefixes it, so "fl flowers" matches "flowers flour".
         System.Array.Sort(words)
+        System.Array.Reverse(words)
 
         ' Take each sorted word and iterate through the whitespace-deliminated words of the field.  For each word, determine if it starts with the current sorted query word.
         Dim remainingWords() As String = field.Split(New Char() {" "c, vbTab, vbLf}, StringSplitOptions.RemoveEmptyEntries)
