@@ -9,13 +9,9 @@ Public Partial Class Catalog
 
     Private Sub LinkToReport_Compute(ByRef result As String)
         ' Set result to the desired field value
-        Dim reportPath As String = Me.Path
         ' The whole path is encoded as one query value, so "/Sales Data/Q1" becomes "%2fSales+Data%2fQ1"
         ' and "&", "#", "+" or "%" in a path stay part of it.
-        reportPath = System.Web.HttpUtility.UrlEncode(reportPath)
-
-        Dim link As String = Me.ReportServerLink & reportPath
-        result = link
+        result = Me.ReportServerLink & System.Web.HttpUtility.UrlEncode(Me.Path)
     End Sub
 
 End Class

@@ -88,26 +88,22 @@ namespace LightSwitchApplication
             
             private static bool __Catalogs_CanInsert(ReportServerDataService d)
             {
-                bool result = true;
-                return result;
+                return true;
             }
             
             private static bool __Catalogs_CanUpdate(ReportServerDataService d)
             {
-                bool result = true;
-                return result;
+                return true;
             }
             
             private static bool __Catalogs_CanDelete(ReportServerDataService d)
             {
-                bool result = true;
-                return result;
+                return true;
             }
             
             private static bool __Catalogs_CanRead(ReportServerDataService d)
             {
-                bool result = true;
-                return result;
+                return true;
             }
             
             private static void __Catalogs_Inserting(ReportServerDataService d, Catalog e)
@@ -140,26 +136,22 @@ namespace LightSwitchApplication
             
             private static bool __Subscriptions_CanInsert(ReportServerDataService d)
             {
-                bool result = true;
-                return result;
+                return true;
             }
             
             private static bool __Subscriptions_CanUpdate(ReportServerDataService d)
             {
-                bool result = true;
-                return result;
+                return true;
             }
             
             private static bool __Subscriptions_CanDelete(ReportServerDataService d)
             {
-                bool result = true;
-                return result;
+                return true;
             }
             
             private static bool __Subscriptions_CanRead(ReportServerDataService d)
             {
-                bool result = true;
-                return result;
+                return true;
             }
             
             private static void __Subscriptions_Inserting(ReportServerDataService d, Subscription e)
@@ -226,8 +218,7 @@ namespace LightSwitchApplication
             
             private static IQueryable __Catalogs_Single_PreprocessQuery(ReportServerDataService d, object[] args)
             {
-                IQueryable<Catalog> result = ((IQueryable<Catalog>)(args[1]));
-                return result;
+                return (IQueryable<Catalog>)args[1];
             }
             
             private static bool __Catalogs_SingleOrDefault_CanExecute(ReportServerDataService d, bool r)
@@ -249,8 +240,7 @@ namespace LightSwitchApplication
             
             private static IQueryable __Catalogs_SingleOrDefault_PreprocessQuery(ReportServerDataService d, object[] args)
             {
-                IQueryable<Catalog> result = ((IQueryable<Catalog>)(args[1]));
-                return result;
+                return (IQueryable<Catalog>)args[1];
             }
             
             private static bool __Catalogs_All_CanExecute(ReportServerDataService d, bool r)
@@ -272,8 +262,7 @@ namespace LightSwitchApplication
             
             private static IQueryable __Catalogs_All_PreprocessQuery(ReportServerDataService d, object[] args)
             {
-                IQueryable<Catalog> result = ((IQueryable<Catalog>)(args[0]));
-                return result;
+                return (IQueryable<Catalog>)args[0];
             }
             
             private static bool __Subscriptions_Single_CanExecute(ReportServerDataService d, bool r)
@@ -295,8 +284,7 @@ namespace LightSwitchApplication
             
             private static IQueryable __Subscriptions_Single_PreprocessQuery(ReportServerDataService d, object[] args)
             {
-                IQueryable<Subscription> result = ((IQueryable<Subscription>)(args[1]));
-                return result;
+                return (IQueryable<Subscription>)args[1];
             }
             
             private static bool __Subscriptions_SingleOrDefault_CanExecute(ReportServerDataService d, bool r)
@@ -318,8 +306,7 @@ namespace LightSwitchApplication
             
             private static IQueryable __Subscriptions_SingleOrDefault_PreprocessQuery(ReportServerDataService d, object[] args)
             {
-                IQueryable<Subscription> result = ((IQueryable<Subscription>)(args[1]));
-                return result;
+                return (IQueryable<Subscription>)args[1];
             }
             
             private static bool __Subscriptions_All_CanExecute(ReportServerDataService d, bool r)
@@ -341,8 +328,7 @@ namespace LightSwitchApplication
             
             private static IQueryable __Subscriptions_All_PreprocessQuery(ReportServerDataService d, object[] args)
             {
-                IQueryable<Subscription> result = ((IQueryable<Subscription>)(args[0]));
-                return result;
+                return (IQueryable<Subscription>)args[0];
             }
         }
     }

@@ -21,8 +21,7 @@ Namespace My.Resources
         Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
                 If Object.ReferenceEquals(resourceMan, Nothing) Then
-                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("Common.ModuleResources", GetType(ModuleResources).Assembly)
-                    resourceMan = temp
+                    resourceMan = New Global.System.Resources.ResourceManager("Common.ModuleResources", GetType(ModuleResources).Assembly)
                 End If
                 Return resourceMan
             End Get
